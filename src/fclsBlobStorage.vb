@@ -1,0 +1,112 @@
+Imports System.Data.SqlClient
+Imports System.Drawing.Printing
+Imports System.IO
+Imports System.Net.Mail
+Imports Microsoft.WindowsAzure.Storage
+Imports Microsoft.WindowsAzure.Storage.Blob
+Imports FirebirdSql.Data.FirebirdClient
+
+Public Class fclsBlobStorage
+
+    Dim clsGlobals As fclsGlobals = New fclsGlobals()
+
+    ''' <summary>
+    ''' Returns Nothing when either the saved account name or key is empty; otherwise the endpoint
+    ''' always uses https.
+    ''' </summary>
+    Function GetBlobStorageAccount() As CloudStorageAccount
+
+        Dim strAccountName As String = ""
+        Dim strAccountValue As String = ""
+        Dim csaSave As CloudStorageAccount
+
+        strAccountName = clsGlobals.GetCloudStorageAccountName()
+        strAccountValue = clsGlobals.GetCloudStorageAccountKey()
+        If strAccountName <> "" And strAccountValue <> "" Then
+            csaSave = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=" & strAccountName & ";AccountKey=" & strAccountValue)
+            Return csaSave
+        End If
+        Return Nothing
+
+    End Function
+
+    Function GetBlobClient(storageAccount As CloudStorageAccount) As Blob.CloudBlobClient
+
+        Dim blobClient = storageAccount.CreateCloudBlobClient()
+
+        Return blobClient
+
+    End Function
+
+    ''' <summary>
+    ''' Only a local reference is built and no request is sent here, so a missing container shows up
+    ''' only when a blob is uploaded or downloaded.
+    ''' </summary>
+    Function GetBlobContainer(blobClient As Blob.CloudBlobClient, strContainerName As String) As CloudBlobContainer
+
+        Dim container = blobClient.GetContainerReference(strContainerName)
+        Return container
+
+    End Function
+
+    Function GetBlockBlob(blobContainer As Blob.CloudBlobContainer, strBlockBlob As String) As CloudBlockBlob
+
+        Dim blob = blobContainer.GetBlockBlobReference(strBlockBlob)
+        Return blob
+
+    End Function
+
+    Sub UploadFileToBlob(blobBlock As Blob.CloudBlockBlob, strFileName As String)
+
+        ' Using closes the local file even if the upload throws.
+        Using fileStream = File.OpenRead(strFileName)
+            ' An existing blob with the same name is replaced.
+            blobBlock.UploadFromStream(fileStream)
+        End Using
+
+    End Sub
+
+    ''' <summary>
+    ''' An empty name shows a message and nothing is uploaded.
+    ''' </summary>
+    Sub SaveFileToCloudStorage(strFileToUpload As String)
+
+        Dim cls As New fclsBlobStorage()
+        Dim blob As CloudBlockBlob
+
+        If strFileToUpload <> "" Then
+
+            ' get the block blob in the configured storage container
+            blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileToUpload))
+            ' upload the file
+            cls.UploadFileToBlob(blob, strFileToUpload)
+
+        Else
+
+            MsgBox("Invalid or missing file name to upload to blob storage on the cloud account.  No action was taken.  Please review and try again.", MsgBoxStyle.Critical, "Bad file name")
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' FileMode.Create overwrites any local file already at the target path.
+    ''' </summary>
+    Sub DownloadCloudStorageToFile(strFileNameLocation As String)
+
+        Dim cls As New fclsBlobStorage()
+        Dim blob As CloudBlockBlob
+
+        ' An empty name returns quietly, with no message.
+        If strFileNameLocation <> "" Then
+
+            ' get the block blob in the configured storage container
+            blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileNameLocation))
+            ' download the file
+            blob.DownloadToFile(clsGlobals.StripPathName(strFileNameLocation), IO.FileMode.Create)
+
+        End If
+
+    End Sub
+
+End Class

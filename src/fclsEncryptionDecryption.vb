@@ -1,0 +1,92 @@
+Imports System.IO
+Imports System.Security
+Imports System.Security.Cryptography
+Imports System.Text
+
+' encrypts data using a hash of a word, an initialization vector and a memory stream.
+
+
+Public NotInheritable Class fclsEncryptionDecryption
+
+    Private TripleDes As TripleDESCryptoServiceProvider
+
+    Sub New(ByVal key As String)
+        ' Initialize the crypto provider.
+        Me.TripleDes = New TripleDESCryptoServiceProvider
+        Me.TripleDes.Key = Me.TruncateHash(key, Me.TripleDes.KeySize \ 8)
+        Me.TripleDes.IV = Me.TruncateHash("", Me.TripleDes.BlockSize \ 8)
+
+    End Sub
+
+
+    Private Function TruncateHash( _
+        ByVal key As String, _
+        ByVal length As Integer) _
+        As Byte()
+
+        Dim sha1 As New SHA1CryptoServiceProvider
+
+        ' Hash the key.
+        Dim keyBytes() As Byte = _
+            System.Text.Encoding.Unicode.GetBytes(key)
+        Dim hash() As Byte = sha1.ComputeHash(keyBytes)
+
+        ' Truncate or pad the hash.
+        ReDim Preserve hash(length - 1)
+        Return hash
+    End Function
+
+    Function EncryptData( _
+        ByVal plaintext As String) _
+        As String
+
+        ' Convert the plaintext string to a byte array. 
+        Dim plaintextBytes() As Byte = _
+            System.Text.Encoding.Unicode.GetBytes(plaintext)
+
+        ' Create the stream.
+        Dim ms As New System.IO.MemoryStream
+            ' Create the encoder to write to the stream.
+            Dim encStream As New CryptoStream(ms, _
+                Me.TripleDes.CreateEncryptor(), _
+                System.Security.Cryptography.CryptoStreamMode.Write)
+
+            ' Use the crypto stream to write the byte array to the stream.
+            encStream.Write(plaintextBytes, 0, plaintextBytes.Length)
+            encStream.FlushFinalBlock()
+
+            ' Convert the encrypted stream to a printable string.
+            Return Convert.ToBase64String(ms.ToArray)
+
+    End Function
+
+    Function DecryptData( _
+        ByVal encryptedtext As String) _
+        As String
+
+        If encryptedtext IsNot Nothing Then
+
+            ' Convert the encrypted text string to a byte array. 
+            Dim encryptedBytes() As Byte = Convert.FromBase64String(encryptedtext)
+
+            ' Create the stream.
+            Dim ms As New System.IO.MemoryStream
+                ' Create the decoder to write to the stream.
+                Dim decStream As New CryptoStream(ms, _
+                    Me.TripleDes.CreateDecryptor(), _
+                    System.Security.Cryptography.CryptoStreamMode.Write)
+
+                ' Use the crypto stream to write the byte array to the stream.
+                decStream.Write(encryptedBytes, 0, encryptedBytes.Length)
+                decStream.FlushFinalBlock()
+
+                ' Convert the plaintext stream to a string.
+                Return System.Text.Encoding.Unicode.GetString(ms.ToArray)
+
+        Else
+            Return "" 'this is just a catch-all for first run-throughs
+        End If
+
+    End Function
+
+End Class
