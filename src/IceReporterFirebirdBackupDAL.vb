@@ -280,10 +280,11 @@ Public Class IceReporterFirebirdBackupDAL
         tblReturn.TableName = "IRFirebirdBackupTasks"
         ' Columns are built by reflection over BackupTask's public properties, so renaming, adding
         ' or retyping a property changes this table's schema. Reflection does not promise property
-        ' order, so callers should find columns by name, not position.
+        ' order, so callers should find columns by name, not position. The names are upper-cased
+        ' to match the database's column names, which the grid looks up case-sensitively.
         Dim objProperties As System.Reflection.PropertyInfo() = objBackup.GetType.GetProperties
         For Each objProp In objProperties
-            tblReturn.Columns.Add(objProp.Name, objProp.PropertyType)
+            tblReturn.Columns.Add(objProp.Name.ToUpper, objProp.PropertyType)
         Next
         Return tblReturn
     End Function

@@ -148,9 +148,9 @@ Public Class fclsGlobals
 
         StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            ' Registry value names are not case-sensitive, so this reads the same value that
-            ' SaveDBSource writes as "DataSource".
-            Return StrProgramkey.GetValue("Datasource")
+            ' Reads the value under the same name that SaveDBSource writes. Mono's registry names
+            ' are case-sensitive.
+            Return StrProgramkey.GetValue("DataSource")
         Catch excpt As Exception
             Return ""
         End Try
@@ -543,7 +543,7 @@ Public Class fclsGlobals
 
     Public Function FormatUSFirebirdDate(ByVal datDate As Date) As String
         ' Month and day are not zero-padded. 7 March 2024 gives "3-7-2024".
-        Return Month(datDate) & "-" & Day(datDate) & "-" & Year(datDate)
+        Return Month(datDate) & "-" & DateAndTime.Day(datDate) & "-" & Year(datDate)
     End Function
 
     Public Sub CalculateDateRange(ByVal CalcDate As DateTime, ByRef MonthStart As String, ByRef MonthEnd As String, Optional ByVal DateFormat As String = "")
@@ -556,7 +556,7 @@ Public Class fclsGlobals
         ' DateSerial rolls month 13 into January of the next year, so December also works. For
         ' February 2024 this is DateSerial(2024, 3, 1) minus one day, which is 29 Feb, giving
         ' intDays = 29.
-        intDays = Day(DateSerial(intYear, intMonth + 1, 1).AddDays(-1))    'Find last date in given month.  Fortunately .NET does most of the work.
+        intDays = DateAndTime.Day(DateSerial(intYear, intMonth + 1, 1).AddDays(-1))    'Find last date in given month.  Fortunately .NET does most of the work.
         'The .AddDays got 1 day after the last day of the month.  So we take away 1 for the last day of the month we were on.
         'The 1 day after just gets us to the next month and our starting point.
 
