@@ -1,0 +1,51 @@
+''' <summary>
+''' Answers the modal windows that a job opens, since a modal MsgBox or dialog blocks its caller.
+''' A timer on the test's thread looks at the open forms: each message box is recorded as
+''' "title|text" and answered; a dialog of a type given to OnDialog is handed to its action once.
+''' </summary>
+Public Class ModalWatcher
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Public MessageAnswer As DialogResult = DialogResult.OK
+    Private ReadOnly dialogActions As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private WithEvents tmr As New Timer With {.Interval = 100}
+
+    Public Sub New()
+        tmr.Start()
+    End Sub
+
+    Public Sub OnDialog(Of T As Form)(act As Action(Of T))
+        dialogActions(GetType(T)) = Sub(f) act(CType(f, T))
+    End Sub
+
+    Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse handled.Contains(f) Then Continue For
+            If f.GetType.Name = "MessageBoxForm" Then
+                handled.Add(f)
+                Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                Messages.Add(f.Text & "|" & text)
+                f.DialogResult = MessageAnswer
+            ElseIf dialogActions.ContainsKey(f.GetType) Then
+                handled.Add(f)
+                dialogActions(f.GetType)(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Lets the form's own events run, e.g. after Show.</summary>
+    Public Shared Sub Pump(Optional ms As Integer = 300)
+        Dim until = Now.AddMilliseconds(ms)
+        While Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tmr.Stop()
+        tmr.Dispose()
+    End Sub
+End Class
