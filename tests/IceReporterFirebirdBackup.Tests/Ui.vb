@@ -30,7 +30,9 @@ Public Class ModalWatcher
                 f.DialogResult = MessageAnswer
             ElseIf dialogActions.ContainsKey(f.GetType) Then
                 handled.Add(f)
-                dialogActions(f.GetType)(f)
+                ' Run after this tick, so that the timer answers the boxes the action opens.
+                Dim act = dialogActions(f.GetType)
+                f.BeginInvoke(Sub() act(f))
             End If
         Next
     End Sub
