@@ -145,6 +145,21 @@ Public Class fclsBackupSettings
         End If
     End Sub
 
+    ''' <summary>
+    ''' Tests the stored settings with the same question that Load asks: 0 is a reachable, online
+    ''' database, 2 one that answers but is not online, and 1 one that cannot be reached.
+    ''' </summary>
+    Private Sub btnTestConnections_Click(sender As Object, e As EventArgs) Handles btnTestConnections.Click
+        Select Case clsGlobals.ReturnDSNShutdown
+            Case 0
+                MsgBox("The database is reachable and online.", MsgBoxStyle.Information, "Connection test")
+            Case 2
+                MsgBox("The database is reachable but is not online.", MsgBoxStyle.Exclamation, "Connection test")
+            Case Else
+                MsgBox("The database cannot be reached with the saved settings.  Please review the settings & try again.", MsgBoxStyle.Critical, "Connection test")
+        End Select
+    End Sub
+
     Private Sub btnShowDSN_Click(sender As Object, e As EventArgs) Handles btnShowDSN.Click
         MsgBox(clsGlobals.LoadDSNLogOnDetails)
     End Sub

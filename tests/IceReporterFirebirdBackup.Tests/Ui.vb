@@ -1,14 +1,15 @@
 ''' <summary>
 ''' Answers the modal windows that a job opens, since a modal MsgBox or dialog blocks its caller.
 ''' A timer on the test's thread looks at the open forms: each message box is recorded as
-''' "title|text" and answered; a dialog of a type given to OnDialog is handed to its action once.
+''' "title|text" and answered; a dialog of a type given to OnDialog, or a window of a title given
+''' to OnWindow, is handed to its action once.
 ''' </summary>
 Public Class ModalWatcher
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
     Public MessageAnswer As DialogResult = DialogResult.OK
-    Private ReadOnly dialogActions As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly dialogActions As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
     Private WithEvents tmr As New Timer With {.Interval = 100}
 
@@ -17,7 +18,12 @@ Public Class ModalWatcher
     End Sub
 
     Public Sub OnDialog(Of T As Form)(act As Action(Of T))
-        dialogActions(GetType(T)) = Sub(f) act(CType(f, T))
+        dialogActions(GetType(T).Name) = Sub(f) act(CType(f, T))
+    End Sub
+
+    ''' <summary>For a window that is not the program's own, such as a folder dialog, by its title.</summary>
+    Public Sub OnWindow(title As String, act As Action(Of Form))
+        dialogActions(title) = act
     End Sub
 
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
@@ -28,10 +34,10 @@ Public Class ModalWatcher
                 Dim text = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
                 Messages.Add(f.Text & "|" & text)
                 f.DialogResult = MessageAnswer
-            ElseIf dialogActions.ContainsKey(f.GetType) Then
+            ElseIf dialogActions.ContainsKey(f.GetType.Name) OrElse dialogActions.ContainsKey(f.Text) Then
                 handled.Add(f)
                 ' Run after this tick, so that the timer answers the boxes the action opens.
-                Dim act = dialogActions(f.GetType)
+                Dim act = If(dialogActions.ContainsKey(f.GetType.Name), dialogActions(f.GetType.Name), dialogActions(f.Text))
                 f.BeginInvoke(Sub() act(f))
             End If
         Next
