@@ -59,7 +59,7 @@ Public Class fclsLogFiles
             row.Item(0) = StripFileName(foundFile)
             dt.Rows.Add(row)
         Next
-        dgvLogFiles.DataSource = dt.AsDataView
+        dgvLogFiles.DataSource = dt.DefaultView
         dgvLogFiles.AutoResizeColumns()
         ' This is a text sort on file names. It gives newest first only when log names begin with
         ' a date that sorts as text.
