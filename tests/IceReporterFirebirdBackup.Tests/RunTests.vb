@@ -8,26 +8,6 @@ Public Class RunTests
         UseTaskDatabase()
     End Sub
 
-    ''' <summary>Clicks Backup Now or Restore Now on the named task and returns what the run window showed.</summary>
-    Private Function RunFromWindow(name As String, restore As Boolean) As String
-        Dim shown As String = ""
-        Using w As New ModalWatcher, f As fclsBackupDatabases = ShowMain(w)
-            w.OnDialog(Of fclsBackupRestoreDatabase)(
-                Sub(d)
-                    Dim until = Now.AddSeconds(120)
-                    While Not d.txtLog.Text.Contains("job completed..") AndAlso Now < until
-                        ModalWatcher.Pump(100)
-                    End While
-                    shown = d.txtLog.Text
-                    d.btnClose.PerformClick()
-                End Sub)
-            SelectTask(f, name)
-            If restore Then f.btnRestoreNow.PerformClick() Else f.btnBackupNow.PerformClick()
-            Assert.Empty(w.Messages)
-        End Using
-        Return shown
-    End Function
-
     Private Shared Function Titles() As String
         Using p = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()

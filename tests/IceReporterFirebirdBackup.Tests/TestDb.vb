@@ -75,6 +75,26 @@ Public Module TestDb
         Return f
     End Function
 
+    ''' <summary>Clicks Backup Now or Restore Now on the named task and returns what the run window showed.</summary>
+    Public Function RunFromWindow(name As String, restore As Boolean) As String
+        Dim shown As String = ""
+        Using w As New ModalWatcher, f As fclsBackupDatabases = ShowMain(w)
+            w.OnDialog(Of fclsBackupRestoreDatabase)(
+                Sub(d)
+                    Dim until = Now.AddSeconds(120)
+                    While Not d.txtLog.Text.Contains("job completed..") AndAlso Now < until
+                        ModalWatcher.Pump(100)
+                    End While
+                    shown = d.txtLog.Text
+                    d.btnClose.PerformClick()
+                End Sub)
+            SelectTask(f, name)
+            If restore Then f.btnRestoreNow.PerformClick() Else f.btnBackupNow.PerformClick()
+            Assert.Empty(w.Messages)
+        End Using
+        Return shown
+    End Function
+
     ''' <summary>Makes the current cell of the main grid the row of the named task.</summary>
     Public Function SelectTask(f As fclsBackupDatabases, name As String) As Integer
         For Each r As DataGridViewRow In f.dgvBackupTasks.Rows
