@@ -124,6 +124,12 @@ Public Class fclsBackupRestoreDatabase
             Return
         End If
 
+        ' Load opens no log file when it finds no task, so there is nothing to run.
+        If logfile Is Nothing Then
+            Me.Close()
+            Return
+        End If
+
         btnClose.Enabled = False
         Timer1.Start()
 
@@ -138,6 +144,12 @@ Public Class fclsBackupRestoreDatabase
         End Try
 
         RunBackupRestore()
+
+        ' A failed run has already logged its error, closed the log and closed the form.
+        If booRunCompleted Then
+            Timer1.Stop()
+            Return
+        End If
 
         Dim EndTime As Date = Now
         Try
@@ -341,6 +353,7 @@ Public Class fclsBackupRestoreDatabase
             Try
                 backupSvc.Execute()
             Catch ex As Exception
+                booRunCompleted = True
                 MsgBox("Error backing up database: " & cs.Database & " Message: " & ex.Message, MsgBoxStyle.Critical, "Database backup error")
                 logfile.WriteLine("Error backing up database: " & cs.Database & " Message: " & ex.Message)
                 logfile.Flush()
@@ -405,6 +418,7 @@ Public Class fclsBackupRestoreDatabase
             Try
                 restoreSvc.Execute()
             Catch ex As FbException
+                booRunCompleted = True
                 MsgBox("Error restoring database: " & cs.Database & " Message: " & ex.Message, MsgBoxStyle.Critical, "Database restore error")
                 logfile.WriteLine("Error restoring database: " & cs.Database & " Message: " & ex.Message)
                 logfile.Flush()

@@ -11,12 +11,12 @@ Public Class fclsBackupSettings
         txtPassword.Text = clsGlobals.GetDBPassword()
         btnCreateNewDatabase.Enabled = False
 
-        ' Any empty field leaves Save enabled and fills in "localhost". Setting the text fires
-        ' TextChanged, which also enables Save.
+        ' Any empty field leaves Save enabled, and an empty datasource becomes "localhost". Setting
+        ' the text fires TextChanged, which also enables Save.
         If txtDatasource.Text = vbNullString Or txtDatabaseName.Text = vbNullString Or txtUserName.Text = vbNullString Or txtPassword.Text = vbNullString Then
             btnSaveConnection.Enabled = True
             btnCreateNewDatabase.Enabled = True
-            txtDatasource.Text = "localhost"
+            If txtDatasource.Text = vbNullString Then txtDatasource.Text = "localhost"
         Else
             ' Must stay after the text assignments above, because each assignment fires a
             ' TextChanged handler that re-enables Save.

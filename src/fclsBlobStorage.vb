@@ -76,6 +76,10 @@ Public Class fclsBlobStorage
 
         If strFileToUpload <> "" Then
 
+            If cls.GetBlobStorageAccount() Is Nothing Then
+                MsgBox("The cloud storage account name or key has not been saved.  No action was taken.  Please review the cloud storage settings and try again.", MsgBoxStyle.Critical, "Missing cloud storage account")
+                Exit Sub
+            End If
             ' get the block blob in the configured storage container
             blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileToUpload))
             ' upload the file
@@ -100,10 +104,14 @@ Public Class fclsBlobStorage
         ' An empty name returns quietly, with no message.
         If strFileNameLocation <> "" Then
 
+            If cls.GetBlobStorageAccount() Is Nothing Then
+                MsgBox("The cloud storage account name or key has not been saved.  No action was taken.  Please review the cloud storage settings and try again.", MsgBoxStyle.Critical, "Missing cloud storage account")
+                Exit Sub
+            End If
             ' get the block blob in the configured storage container
             blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileNameLocation))
             ' download the file
-            blob.DownloadToFile(clsGlobals.StripPathName(strFileNameLocation), IO.FileMode.Create)
+            blob.DownloadToFile(strFileNameLocation, IO.FileMode.Create)
 
         End If
 

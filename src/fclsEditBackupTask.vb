@@ -561,7 +561,14 @@ Public Class fclsEditBackupTask
             objFBCmd.Parameters(26).Value = gloBackupTaskID
         End If
 
-        objFBCmd.ExecuteNonQuery()
+        Try
+            objFBCmd.ExecuteNonQuery()
+        Catch ex As FbException
+            ' The dialog stays open so the task can be corrected.
+            objFBConn.Close()
+            MsgBox("Error saving backup task.  Message: " & ex.Message, MsgBoxStyle.Critical, "Error saving backup task")
+            Return
+        End Try
 
         ' Close the connection to the DataPro.fdb
         objFBConn.Close()

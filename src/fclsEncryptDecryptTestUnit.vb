@@ -23,6 +23,8 @@ Public Class fclsEncryptDecryptTestUnit
             txtDecryptText.Text = decrypted
         Catch ex As System.Security.Cryptography.CryptographicException
             MsgBox("The data could not be decrypted with the password.")
+        Catch ex As FormatException
+            MsgBox("The data could not be decrypted with the password.")
         End Try
     End Sub
 

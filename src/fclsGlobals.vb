@@ -55,9 +55,8 @@ Public Class fclsGlobals
         If strDefaultDatabase = "" Or strDefaultUser = "" Or strDefaultPassword = "" Or strDefaultDataSource = "" Then
             FBConnectStr = ""
         Else
-            ' Dialect=3 selects Firebird SQL dialect 3. The values are joined in as stored, with
-            ' no quoting.
-            FBConnectStr = "Database=" & strDefaultDatabase & ";" & "User=" & strDefaultUser & ";" & "Password=" & strDefaultPassword & ";" & "Datasource=" & strDefaultDataSource & ";Dialect=3"
+            ' Dialect=3 selects Firebird SQL dialect 3. The builder quotes values that hold ; or =.
+            FBConnectStr = (New FbConnectionStringBuilder With {.Database = strDefaultDatabase, .UserID = strDefaultUser, .Password = strDefaultPassword, .DataSource = strDefaultDataSource, .Dialect = 3}).ToString()
         End If
 
         Return FBConnectStr
@@ -317,6 +316,7 @@ Public Class fclsGlobals
                 Cursor.Current = Cursors.Default
                 Return myDataSet
             Catch fbexcpt As FbException
+                myFBConnection.Close()
                 Cursor.Current = Cursors.Default
                 MsgBox("Error in loading dataset name " & strTable & ".  Exception: " & fbexcpt.ErrorCode & " = " _
                        & fbexcpt.Message, MsgBoxStyle.Information, "Error loading dataset")
@@ -353,6 +353,7 @@ Public Class fclsGlobals
                 Cursor.Current = Cursors.Default
                 Return myDataSet.Tables(strTable)
             Catch fbexcpt As FbException
+                myFBConnection.Close()
                 Cursor.Current = Cursors.Default
                 MsgBox("Error in loading datatable name " & strTable & ".  Exception: " & fbexcpt.ErrorCode & " = " _
                        & fbexcpt.Message, MsgBoxStyle.Information, "Error loading datatable")
@@ -380,7 +381,7 @@ Public Class fclsGlobals
             Try
                 ' Every field, including the last on each line, is followed by a tab. DBNull
                 ' values write as empty fields.
-                Dim fs As New FileStream(SaveFile.FileName, FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fs As New FileStream(SaveFile.FileName, FileMode.Create, FileAccess.Write)
                 Dim IceStreamWriter As New StreamWriter(fs)
                 For intCurrentArrayVariable = 0 To IceTable.Columns.Count - 1
                     IceStreamWriter.Write(IceTable.Columns(intCurrentArrayVariable).ToString & vbTab)
@@ -617,11 +618,13 @@ Public Class fclsGlobals
 
         'Loop thru data and write to file
         For intRowLoop = 0 To dgvDataView.RowCount - 1
+            ' The grid's new-row placeholder is always last and holds no data.
+            If dgvDataView.Rows(intRowLoop).IsNewRow Then Exit For
             strDataLine = ""
             For intColumnLoop = 0 To dgvDataView.ColumnCount - 1
                 'Get what's in the datagridview and export it to the right column.  To get this to work you need to use a For Next as .Rows(iRowloop).Cells(intColumnLoop).Value was not exporting the correct value.
                 'I think it's to do with how it interprets rowindex, columnindex ie xyz coordinates on the datagridview
-                strDataLine = strDataLine & dgvDataView(intColumnLoop, intRowLoop).Value.ToString.Replace(",", " ")
+                strDataLine = strDataLine & Convert.ToString(dgvDataView(intColumnLoop, intRowLoop).Value).Replace(",", " ")
                 If intColumnLoop <> dgvDataView.Columns.Count - 1 Then
                     strDataLine = strDataLine & ","
                 End If

@@ -52,13 +52,15 @@ Public Class fclsLogFiles
 
     Private Sub LoadLogFileView()
         Dim row As DataRow
-        ' GetFiles lists the top level of the folder only. If the folder does not exist, it
-        ' throws.
-        For Each foundFile As String In My.Computer.FileSystem.GetFiles(txtLogFileLocation.Text)
-            row = dt.NewRow
-            row.Item(0) = StripFileName(foundFile)
-            dt.Rows.Add(row)
-        Next
+        ' GetFiles lists the top level of the folder only. A folder that does not exist yet, as
+        ' before the first run, lists no files.
+        If Directory.Exists(txtLogFileLocation.Text) Then
+            For Each foundFile As String In My.Computer.FileSystem.GetFiles(txtLogFileLocation.Text)
+                row = dt.NewRow
+                row.Item(0) = StripFileName(foundFile)
+                dt.Rows.Add(row)
+            Next
+        End If
         dgvLogFiles.DataSource = dt.DefaultView
         dgvLogFiles.AutoResizeColumns()
         ' This is a text sort on file names. It gives newest first only when log names begin with

@@ -28,6 +28,10 @@ Public Class fclsUnitTests
         txtUploadCloudStorage.Refresh()
         Dim storageAccount As CloudStorageAccount
         storageAccount = clsAzureStorage.GetBlobStorageAccount()
+        If storageAccount Is Nothing Then
+            MsgBox("The cloud storage account name or key has not been saved.", MsgBoxStyle.Critical, "Missing cloud storage account")
+            Exit Sub
+        End If
         txtUploadCloudStorage.Text = "Creating blob client"
         txtUploadCloudStorage.Refresh()
         Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
@@ -55,6 +59,10 @@ Public Class fclsUnitTests
         txtDownloadCloudStorage.Refresh()
         Dim storageAccount As CloudStorageAccount
         storageAccount = clsAzureStorage.GetBlobStorageAccount()
+        If storageAccount Is Nothing Then
+            MsgBox("The cloud storage account name or key has not been saved.", MsgBoxStyle.Critical, "Missing cloud storage account")
+            Exit Sub
+        End If
         txtDownloadCloudStorage.Text = "Creating blob client"
         txtDownloadCloudStorage.Refresh()
         Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
@@ -67,7 +75,7 @@ Public Class fclsUnitTests
         txtDownloadCloudStorage.Text = "Downloading blob to file"
         txtDownloadCloudStorage.Refresh()
         ' FileMode.Create replaces whatever already exists at the target path.
-        blob.DownloadToFile("C:\temp", IO.FileMode.Create)
+        blob.DownloadToFile("C:\temp\sample_icereporter.zip", IO.FileMode.Create)
         txtDownloadCloudStorage.Text = "Blob download completed"
         txtDownloadCloudStorage.Refresh()
     End Sub

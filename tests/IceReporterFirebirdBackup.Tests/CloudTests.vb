@@ -34,7 +34,24 @@ Public Class CloudTests
     End Sub
 
     <Fact>
-    Public Sub TestCloudUploadSendsTheSampleFile()
+    Public Sub CloudCopyWithoutSavedAccountSaysSo()
+        g.SaveCloudStorageAccountName("")
+        Dim name = Unique("NOACCOUNT")
+        AddTask(name, "SAVETOCLOUDSTORAGE=Y")
+        Dim messages As New List(Of String)
+        Assert.Contains("Backup job completed..", RunFromWindow(name, False, messages))
+        Assert.Equal({"Missing cloud storage account"}, messages.Select(Function(m) m.Split("|"c)(0)))
+        Using w As New ModalWatcher, f As New fclsUnitTests
+            f.Show()
+            f.btnTestCloudStorage.PerformClick()
+            f.btnDownloadCloudStorage.Enabled = True
+            f.btnDownloadCloudStorage.PerformClick()
+            Assert.Equal({"Missing cloud storage account", "Missing cloud storage account"}, w.Messages.Select(Function(m) m.Split("|"c)(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TestCloudUploadAndDownloadRoundTripTheSampleFile()
         ' Where the screen's fixed Windows path leads under MONO_IOMAP from the working directory.
         Dim sample = Path.Combine(CurDir(), "D:/Users/jdoe/Backups/Ice Reporter Client Backups/Sample Client Files/Database Backups/SAMPLE_ICEREPORTER.zip")
         Directory.CreateDirectory(Path.GetDirectoryName(sample))
@@ -44,7 +61,12 @@ Public Class CloudTests
             f.Show()
             f.btnTestCloudStorage.PerformClick()
             Assert.Equal("Blob upload completed", f.txtUploadCloudStorage.Text)
+            Directory.CreateDirectory(Path.Combine(CurDir(), "C:/temp"))
+            f.btnDownloadCloudStorage.Enabled = True
+            f.btnDownloadCloudStorage.PerformClick()
+            Assert.Equal("Blob download completed", f.txtDownloadCloudStorage.Text)
         End Using
         Assert.Equal(bytes, BlobBytes("sample_icereporter.zip"))
+        Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(CurDir(), "C:/temp/sample_icereporter.zip")))
     End Sub
 End Class

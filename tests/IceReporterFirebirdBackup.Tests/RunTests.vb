@@ -65,6 +65,26 @@ Public Class RunTests
     End Sub
 
     <Fact>
+    Public Sub FailedRunShowsOnlyTheEngineErrorAndMissingTaskCloses()
+        Dim name = Unique("FAIL")
+        g.SaveLogFileLocation("")
+        AddTask(name, "YN_ZIPCOPY=Y", "DATABASENAME=" & Work & "/missing.fdb")
+        Using w As New ModalWatcher, f As fclsBackupDatabases = ShowMain(w)
+            SelectTask(f, name)
+            f.btnBackupNow.PerformClick()
+            SelectTask(f, name)
+            f.btnRestoreNow.PerformClick()
+            Assert.Equal({"Database backup error", "Database restore error"}, w.Messages.Select(Function(m) m.Split("|"c)(0)))
+        End Using
+        Using w As New ModalWatcher, d As New fclsBackupRestoreDatabase With {.gloBackupID = Integer.MaxValue, .gloBackupRestore = "Backup"}
+            d.Show()
+            ModalWatcher.Pump(1500)
+            Assert.True(d.IsDisposed)
+            Assert.Equal({"Error loading backup task|Error in loading backup task.  No data found.  Please review & try again."}, w.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CommandLineRunsTaskUnattendedOrShowsItsMessages()
         Dim name = Unique("CLI")
         Dim id = AddTask(name, "NORESTOREALLOWED=Y")
@@ -83,8 +103,19 @@ Public Class RunTests
 
     <Fact>
     Public Sub LogsScreenListsNewestFirstAndOpensInNotepad()
-        Dim logs = Directory.CreateDirectory(Path.Combine(Work, Unique("logs"))).FullName
+        Dim logs = Path.Combine(Work, Unique("logs"))
         g.SaveLogFileLocation(logs)
+        Dim rowsBeforeFirstRun = -1
+        Using w As New ModalWatcher, f As fclsBackupDatabases = ShowMain(w)
+            w.OnDialog(Of fclsLogFiles)(
+                Sub(d)
+                    rowsBeforeFirstRun = d.dgvLogFiles.Rows.Count
+                    d.Close()
+                End Sub)
+            f.btnLogs.PerformClick()
+        End Using
+        Assert.Equal(0, rowsBeforeFirstRun)
+        Directory.CreateDirectory(logs)
         File.WriteAllText(Path.Combine(logs, "20260101 010101-Backup-A.txt"), "old")
         File.WriteAllText(Path.Combine(logs, "20261201 010101-Backup-B.txt"), "new")
         Dim names As New List(Of String)

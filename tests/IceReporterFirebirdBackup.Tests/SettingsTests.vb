@@ -130,7 +130,9 @@ Public Class SettingsTests
             Assert.Equal("masterkey", f.txtDecryptText.Text)
             f.txtEncryptedText.Text = New fclsEncryptionDecryption("another key").EncryptData("masterkey")
             f.btnDecryptText.PerformClick()
-            Assert.Equal({"|The data could not be decrypted with the password."}, w.Messages.Select(Function(m) m.Substring(m.IndexOf("|"c))))
+            f.txtEncryptedText.Text = "not encrypted!"
+            f.btnDecryptText.PerformClick()
+            Assert.Equal({"|The data could not be decrypted with the password.", "|The data could not be decrypted with the password."}, w.Messages.Select(Function(m) m.Substring(m.IndexOf("|"c))))
         End Using
     End Sub
 End Class

@@ -42,10 +42,17 @@ Public Class TaskTests
                     d.txtBackupLocation.Text = Work & "/"
                     d.txtBackupFilename.Text = name & ".fbk"
                     d.cbxCreateZipCopy.Checked = True
-                    d.btnSaveBackupTask.PerformClick()
+                    Try
+                        d.btnSaveBackupTask.PerformClick()
+                    Finally
+                        ' A second task of the same name is refused and its dialog stays open.
+                        If d.DialogResult <> DialogResult.OK Then d.Close()
+                    End Try
                 End Sub)
             f.btnAddBackupTask.PerformClick()
-            Assert.Equal({"Missing task name|Task name cannot be blank.  Please enter a task name."}, w.Messages)
+            f.btnAddBackupTask.PerformClick()
+            Dim blank = "Missing task name|Task name cannot be blank.  Please enter a task name."
+            Assert.Equal({blank, blank, "Error saving backup task"}, w.Messages.Select(Function(m) If(m = blank, m, m.Split("|"c)(0))))
             Assert.Contains(name, GridNames(f))
         End Using
         Dim row = Tasks("SELECT * FROM FIREBIRDBACKUPS WHERE TASKNAME=@p0", name).Rows(0)

@@ -75,22 +75,22 @@ Public Module TestDb
         Return f
     End Function
 
-    ''' <summary>Clicks Backup Now or Restore Now on the named task and returns what the run window showed.</summary>
-    Public Function RunFromWindow(name As String, restore As Boolean) As String
+    ''' <summary>
+    ''' Clicks Backup Now or Restore Now on the named task and returns what the run window showed.
+    ''' The boxes shown go to messages when given; otherwise there must be none.
+    ''' </summary>
+    Public Function RunFromWindow(name As String, restore As Boolean, Optional messages As List(Of String) = Nothing) As String
         Dim shown As String = ""
+        Dim until = Now.AddSeconds(120)
         Using w As New ModalWatcher, f As fclsBackupDatabases = ShowMain(w)
             w.OnDialog(Of fclsBackupRestoreDatabase)(
                 Sub(d)
-                    Dim until = Now.AddSeconds(120)
-                    While Not d.txtLog.Text.Contains("job completed..") AndAlso Now < until
-                        ModalWatcher.Pump(100)
-                    End While
                     shown = d.txtLog.Text
                     d.btnClose.PerformClick()
-                End Sub)
+                End Sub, Function(d) d.txtLog.Text.Contains("job completed..") OrElse Now > until)
             SelectTask(f, name)
             If restore Then f.btnRestoreNow.PerformClick() Else f.btnBackupNow.PerformClick()
-            Assert.Empty(w.Messages)
+            If messages Is Nothing Then Assert.Empty(w.Messages) Else messages.AddRange(w.Messages)
         End Using
         Return shown
     End Function

@@ -2,7 +2,8 @@
 ''' Answers the modal windows that a job opens, since a modal MsgBox or dialog blocks its caller.
 ''' A timer on the test's thread looks at the open forms: each message box is recorded as
 ''' "title|text" and answered; a dialog of a type given to OnDialog, or a window of a title given
-''' to OnWindow, is handed to its action once.
+''' to OnWindow, is handed to its action once, when its ready test (if any) holds. An action
+''' that waits would hold up the boxes shown beneath it, so it waits with a ready test instead.
 ''' </summary>
 Public Class ModalWatcher
     Implements IDisposable
@@ -10,6 +11,7 @@ Public Class ModalWatcher
     Public ReadOnly Messages As New List(Of String)
     Public MessageAnswer As DialogResult = DialogResult.OK
     Private ReadOnly dialogActions As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly readyTests As New Dictionary(Of String, Func(Of Form, Boolean))
     Private ReadOnly handled As New HashSet(Of Form)
     Private WithEvents tmr As New Timer With {.Interval = 100}
 
@@ -17,8 +19,9 @@ Public Class ModalWatcher
         tmr.Start()
     End Sub
 
-    Public Sub OnDialog(Of T As Form)(act As Action(Of T))
+    Public Sub OnDialog(Of T As Form)(act As Action(Of T), Optional ready As Func(Of T, Boolean) = Nothing)
         dialogActions(GetType(T).Name) = Sub(f) act(CType(f, T))
+        If ready IsNot Nothing Then readyTests(GetType(T).Name) = Function(f) ready(CType(f, T))
     End Sub
 
     ''' <summary>For a window that is not the program's own, such as a folder dialog, by its title.</summary>
@@ -35,6 +38,7 @@ Public Class ModalWatcher
                 Messages.Add(f.Text & "|" & text)
                 f.DialogResult = MessageAnswer
             ElseIf dialogActions.ContainsKey(f.GetType.Name) OrElse dialogActions.ContainsKey(f.Text) Then
+                If readyTests.ContainsKey(f.GetType.Name) AndAlso Not readyTests(f.GetType.Name)(f) Then Continue For
                 handled.Add(f)
                 ' Run after this tick, so that the timer answers the boxes the action opens.
                 Dim act = If(dialogActions.ContainsKey(f.GetType.Name), dialogActions(f.GetType.Name), dialogActions(f.Text))
