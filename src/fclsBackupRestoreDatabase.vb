@@ -117,6 +117,14 @@ Public Class fclsBackupRestoreDatabase
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' The window's close box skips btnClose, so the log is closed here too. A second Close does
+    ''' nothing.
+    ''' </summary>
+    Private Sub fclsBackupRestoreDatabase_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If logfile IsNot Nothing Then logfile.Close()
+    End Sub
+
     Private Sub fclsBackupRestoreDatabase_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
         ' Activated fires each time the form regains focus. This flag keeps the job and its
         ' follow-up steps from running again.

@@ -46,7 +46,7 @@ Public Class fclsBackupSettings
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
 
-        ' The flag is set only after all four fields are saved. End stops the process at once, so
+        ' The flag is set once Save has stored any field. End stops the process at once, so
         ' the new settings load only on the next start. Esc reaches this handler too, through
         ' CancelButton.
         If booDatabaseSettingsChanged = True Then
@@ -66,11 +66,12 @@ Public Class fclsBackupSettings
 
     ''' <summary>
     ''' Fields are saved one at a time. A blank field stops the save, but the fields before it stay
-    ''' saved and the flag is not set.
+    ''' saved, so the flag is set once the first field is saved.
     ''' </summary>
     Private Sub btnSaveConnection_Click(sender As Object, e As EventArgs) Handles btnSaveConnection.Click
         If txtDatasource.Text <> vbNullString Then
             clsGlobals.SaveDBSource(txtDatasource.Text)
+            booDatabaseSettingsChanged = True
         Else
             MsgBox("You must provide a datasource.  It could be Localhost or an IP/Server name.", MsgBoxStyle.Critical, "Missing Datasource name")
             txtDatasource.Select()
@@ -135,13 +136,13 @@ Public Class fclsBackupSettings
             oDialog.SelectedPath = txtLogFileLocation.Text
         End If
 
-        ' The location is saved only on OK. Cancelling empties the box but keeps the stored
-        ' location.
+        ' The location is saved only on OK. Cancelling keeps the stored location and shows it
+        ' again.
         If oDialog.ShowDialog = DialogResult.OK Then
             txtLogFileLocation.Text = oDialog.SelectedPath
             clsGlobals.SaveLogFileLocation(txtLogFileLocation.Text)
         Else
-            txtLogFileLocation.Text = ""
+            txtLogFileLocation.Text = clsGlobals.GetLogFileLocation
         End If
     End Sub
 
