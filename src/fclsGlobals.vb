@@ -19,15 +19,10 @@ Public Class fclsGlobals
     Private strSQL As String
 
     Public Function LoadDSNLogOnDetails() As String
-        Dim strRegKey As RegistryKey
         Dim strDefaultDatabase As String
         Dim strDefaultUser As String
         Dim strDefaultPassword As String
-        Dim strDefaultRole As String
         Dim strDefaultDataSource As String
-
-        Dim StrProgramkey As RegistryKey
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
 
         'Open the database start parameters key under Programs if one is set.  Otherwise initialise the database start parameters
         Try
@@ -63,17 +58,17 @@ Public Class fclsGlobals
     End Function
 
     Public Function GetDBPassword() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
         Dim strEncryptedPWD As String
         Dim strDecryptedPWD As String
 
         Try
 
-            StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+            regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
             Dim EnDecrypter As New fclsEncryptionDecryption(My.Resources.EncryptionPassword)
             ' A missing program key returns "" rather than raising an exception.
-            If StrProgramkey IsNot Nothing Then
-                strEncryptedPWD = StrProgramkey.GetValue("Password")
+            If regProgramKey IsNot Nothing Then
+                strEncryptedPWD = regProgramKey.GetValue("Password")
                 'Only convert if multiple of 4
                 If Len(strEncryptedPWD) Mod 4 = 0 Then
                     strDecryptedPWD = EnDecrypter.DecryptData(strEncryptedPWD)
@@ -92,124 +87,124 @@ Public Class fclsGlobals
     End Function
 
     Public Sub SaveDBPassword(ByVal strPWD As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
         Dim strEncryptedPWD As String
 
         ' CreateSubKey opens the key, or creates it if needed, with write access. The stored value
         ' is encrypted text that GetDBPassword decrypts with the same resource password.
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
         Dim EnDecrypter As New fclsEncryptionDecryption(My.Resources.EncryptionPassword)
         strEncryptedPWD = EnDecrypter.EncryptData(strPWD)
-        StrProgramkey.SetValue("Password", strEncryptedPWD)
+        regProgramKey.SetValue("Password", strEncryptedPWD)
 
     End Sub
 
     Public Function GetDBUserName() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
             ' OpenSubKey returns Nothing when the key is absent. The resulting exception is caught
             ' and "" is returned.
-            Return StrProgramkey.GetValue("DBUser")
+            Return regProgramKey.GetValue("DBUser")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveDBUserName(ByVal strUser As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("DBUser", strUser)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("DBUser", strUser)
     End Sub
 
     Public Function GetDBName() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            Return StrProgramkey.GetValue("DBName")
+            Return regProgramKey.GetValue("DBName")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveDBName(ByVal strName As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("DBName", strName)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("DBName", strName)
     End Sub
 
     Public Function GetDBSource() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
             ' Reads the value under the same name that SaveDBSource writes. Mono's registry names
             ' are case-sensitive.
-            Return StrProgramkey.GetValue("DataSource")
+            Return regProgramKey.GetValue("DataSource")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveDBSource(ByVal strSource As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("DataSource", strSource)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("DataSource", strSource)
     End Sub
 
     Public Function GetLogFileLocation() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            Return StrProgramkey.GetValue("LogFileLocation")
+            Return regProgramKey.GetValue("LogFileLocation")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveLogFileLocation(ByVal strSource As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("LogFileLocation", strSource)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("LogFileLocation", strSource)
     End Sub
 
     Public Function GetCloudStorageAccountName() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            Return StrProgramkey.GetValue("CloudStorageAccountName")
+            Return regProgramKey.GetValue("CloudStorageAccountName")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveCloudStorageAccountName(ByVal strName As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("CloudStorageAccountName", strName)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("CloudStorageAccountName", strName)
     End Sub
 
     Public Function GetCloudStorageAccountKey() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
         Dim strEncryptedPWD As String
         Dim strDecryptedPWD As String
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Dim EnDecrypter As New fclsEncryptionDecryption(My.Resources.EncryptionPassword)
 
         Try
 
             ' Only CryptographicException is caught, so a missing program key reaches the caller
             ' as an exception instead of "".
-            strEncryptedPWD = StrProgramkey.GetValue("CloudStorageAccountKey")
+            strEncryptedPWD = regProgramKey.GetValue("CloudStorageAccountKey")
             'Only convert if multiple of 4 and not equal to ""
             If Len(strEncryptedPWD) Mod 4 = 0 And strEncryptedPWD <> "" Then
                 strDecryptedPWD = EnDecrypter.DecryptData(strEncryptedPWD)
@@ -225,32 +220,32 @@ Public Class fclsGlobals
     End Function
 
     Public Sub SaveCloudStorageAccountKey(ByVal strPWD As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
         Dim strEncryptedPWD As String
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
         Dim EnDecrypter As New fclsEncryptionDecryption(My.Resources.EncryptionPassword)
         strEncryptedPWD = EnDecrypter.EncryptData(strPWD)
-        StrProgramkey.SetValue("CloudStorageAccountKey", strEncryptedPWD)
+        regProgramKey.SetValue("CloudStorageAccountKey", strEncryptedPWD)
 
     End Sub
 
     Public Function GetCloudStorageContainerName() As String
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            Return StrProgramkey.GetValue("CloudStorageContainerName")
+            Return regProgramKey.GetValue("CloudStorageContainerName")
         Catch excpt As Exception
             Return ""
         End Try
     End Function
 
     Public Sub SaveCloudStorageContainerName(ByVal strName As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("CloudStorageContainerName", strName)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("CloudStorageContainerName", strName)
     End Sub
 
     Public Function ReturnDSNShutdown() As Integer
@@ -438,11 +433,11 @@ Public Class fclsGlobals
     End Function
 
     Public Function GetRegistryVersion() As String
-        Dim StrProgramkey As RegistryKey, StrVersion As String
+        Dim regProgramKey As RegistryKey, StrVersion As String
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            StrVersion = StrProgramkey.GetValue("Version")
+            StrVersion = regProgramKey.GetValue("Version")
         Catch excpt As Exception
             StrVersion = ""
         End Try
@@ -450,35 +445,35 @@ Public Class fclsGlobals
     End Function
 
     Public Sub SetRegistryVersion()
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
         ' The file version is what GetRegistryVersion later reads back.
-        StrProgramkey.SetValue("Version", GetAssemblyVersion())
+        regProgramKey.SetValue("Version", GetAssemblyVersion())
     End Sub
 
     Public Sub DeleteRegistryEntries()
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
         ' Opening the key writable is required for DeleteValue. Each delete has its own Try, so a
         ' missing value or a missing key does not stop the other.
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey, True)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey, True)
         Try
-            StrProgramkey.DeleteValue("Version")
+            regProgramKey.DeleteValue("Version")
         Catch excpt As Exception
         End Try
         Try
-            StrProgramkey.DeleteValue("DefaultDataSource")
+            regProgramKey.DeleteValue("DefaultDataSource")
         Catch excpt As Exception
         End Try
     End Sub
 
     Public Function GetCompressionLevel() As String
-        Dim StrProgramkey As RegistryKey, StrCompressionLevel As String
+        Dim regProgramKey As RegistryKey, StrCompressionLevel As String
 
-        StrProgramkey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
+        regProgramKey = Registry.CurrentUser.OpenSubKey(strProgramRegKey)
         Try
-            StrCompressionLevel = StrProgramkey.GetValue("CompressionLevel")
+            StrCompressionLevel = regProgramKey.GetValue("CompressionLevel")
         Catch excpt As Exception
             StrCompressionLevel = ""
         End Try
@@ -486,10 +481,10 @@ Public Class fclsGlobals
     End Function
 
     Public Sub SetCompressionLevel(ByVal strCompressionLevel As String)
-        Dim StrProgramkey As RegistryKey
+        Dim regProgramKey As RegistryKey
 
-        StrProgramkey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
-        StrProgramkey.SetValue("CompressionLevel", strCompressionLevel)
+        regProgramKey = Registry.CurrentUser.CreateSubKey(strProgramRegKey)
+        regProgramKey.SetValue("CompressionLevel", strCompressionLevel)
     End Sub
 
     Public Function CountChars(ByVal strinput As String, ByVal strchar As Char) As Integer
