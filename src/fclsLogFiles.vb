@@ -35,7 +35,6 @@ Public Class fclsLogFiles
     Private Sub btnOpenLog_Click(sender As Object, e As EventArgs) Handles btnOpenLog.Click
         Dim LogFile As String
         Dim rowIndex As Integer
-        Dim openProgram As New Process()
         If dgvLogFiles.Rows.Count > 0 Then
             rowIndex = dgvLogFiles.CurrentCell.RowIndex()
             If clsGlobals.GetLogFileLocation <> "" Then
@@ -45,8 +44,7 @@ Public Class fclsLogFiles
             Else
                 LogFile = CurDir() & "\Logs\" & dgvLogFiles.Item(0, rowIndex).Value
             End If
-            openProgram.StartInfo.UseShellExecute = False
-            openProgram.Start("notepad.exe", LogFile)
+            Process.Start("notepad.exe", LogFile)
         End If
     End Sub
 
@@ -107,7 +105,6 @@ Public Class fclsLogFiles
     Private Sub dgvLogFiles_DoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgvLogFiles.DoubleClick
         Dim LogFile As String
         Dim rowIndex As Integer
-        Dim openProgram As New Process()
         If dgvLogFiles.Rows.Count > 0 Then
             rowIndex = dgvLogFiles.CurrentCell.RowIndex()
             If clsGlobals.GetLogFileLocation <> "" Then
@@ -115,8 +112,7 @@ Public Class fclsLogFiles
             Else
                 LogFile = CurDir() & "\Logs\" & dgvLogFiles.Item(0, rowIndex).Value
             End If
-            openProgram.StartInfo.UseShellExecute = False
-            openProgram.Start("notepad.exe", LogFile)
+            Process.Start("notepad.exe", LogFile)
         End If
     End Sub
 End Class
