@@ -124,7 +124,7 @@ Public Class fclsBackupDatabases
         'Get the current selected record, if possible
         If dgvBackupTasks.Rows.Count > 0 Then
             Try
-                intCurrentRowIndex = CInt(dgvBackupTasks.CurrentCell.RowIndex)
+                intCurrentRowIndex = dgvBackupTasks.CurrentCell.RowIndex
             Catch ex As Exception
                 'No selected record
             End Try

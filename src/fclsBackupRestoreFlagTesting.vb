@@ -92,7 +92,7 @@ Public Class fclsBackupRestoreFlagTesting
     Private Sub UpdateRestoreFlags()
         ' This reset must come first. Without it, flags from earlier ticks would stay set after
         ' their boxes were cleared.
-        restoreSvc.Options = CType(0, FbRestoreFlags)
+        restoreSvc.Options = 0
         If cbxCreateDatabase.Checked Then restoreSvc.Options = restoreSvc.Options Or FbRestoreFlags.Create
         If cbxReplaceDatabase.Checked Then restoreSvc.Options = restoreSvc.Options Or FbRestoreFlags.Replace
         If cbxDeactivateIndexes.Checked Then restoreSvc.Options = restoreSvc.Options Or FbRestoreFlags.DeactivateIndexes
@@ -112,7 +112,7 @@ Public Class fclsBackupRestoreFlagTesting
     Private Sub UpdateBackupFlags()
         ' Clearing first keeps the shown number in step with the current ticks, not with past
         ' ones.
-        backupSvc.Options = CType(0, FbBackupFlags)
+        backupSvc.Options = 0
         If cbxUseNonTransportable.Checked Then backupSvc.Options = backupSvc.Options Or FbBackupFlags.NonTransportable
         If cbxNoGarbageCollection.Checked Then backupSvc.Options = backupSvc.Options Or FbBackupFlags.NoGarbageCollect
         If cbxIgnoreCheckSum.Checked Then backupSvc.Options = backupSvc.Options Or FbBackupFlags.IgnoreChecksums
