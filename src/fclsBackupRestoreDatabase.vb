@@ -46,7 +46,7 @@ Public Class fclsBackupRestoreDatabase
     Private WithEvents restoreSvc As New FbRestore()
     Private backupFile As FbBackupFile
     Private cs As New FbConnectionStringBuilder()
-    Dim booFormLoaded As Boolean = False
+    Dim booRunStarted As Boolean = False
     Dim logfile As StreamWriter
     Dim logfilename As String
     Private worker As System.ComponentModel.BackgroundWorker
@@ -286,10 +286,10 @@ Public Class fclsBackupRestoreDatabase
     ''' arrives before booRunCompleted is set.
     ''' </summary>
     Private Sub RunBackupRestore()
-        If booFormLoaded Then
+        If booRunStarted Then
             Return
         Else
-            booFormLoaded = True
+            booRunStarted = True
         End If
 
         ' Only the exact values "Backup" and "Restore" are accepted.
