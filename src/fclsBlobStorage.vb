@@ -18,13 +18,11 @@ Public Class fclsBlobStorage
 
         Dim strAccountName As String = ""
         Dim strAccountValue As String = ""
-        Dim csaSave As CloudStorageAccount
 
         strAccountName = clsGlobals.GetCloudStorageAccountName()
         strAccountValue = clsGlobals.GetCloudStorageAccountKey()
         If strAccountName <> "" And strAccountValue <> "" Then
-            csaSave = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=" & strAccountName & ";AccountKey=" & strAccountValue)
-            Return csaSave
+            Return CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=" & strAccountName & ";AccountKey=" & strAccountValue)
         End If
         Return Nothing
 
@@ -32,9 +30,7 @@ Public Class fclsBlobStorage
 
     Function GetBlobClient(storageAccount As CloudStorageAccount) As Blob.CloudBlobClient
 
-        Dim blobClient = storageAccount.CreateCloudBlobClient()
-
-        Return blobClient
+        Return storageAccount.CreateCloudBlobClient()
 
     End Function
 
@@ -44,15 +40,13 @@ Public Class fclsBlobStorage
     ''' </summary>
     Function GetBlobContainer(blobClient As Blob.CloudBlobClient, strContainerName As String) As CloudBlobContainer
 
-        Dim container = blobClient.GetContainerReference(strContainerName)
-        Return container
+        Return blobClient.GetContainerReference(strContainerName)
 
     End Function
 
     Function GetBlockBlob(blobContainer As Blob.CloudBlobContainer, strBlockBlob As String) As CloudBlockBlob
 
-        Dim blob = blobContainer.GetBlockBlobReference(strBlockBlob)
-        Return blob
+        Return blobContainer.GetBlockBlobReference(strBlockBlob)
 
     End Function
 
@@ -71,19 +65,18 @@ Public Class fclsBlobStorage
     ''' </summary>
     Sub SaveFileToCloudStorage(strFileToUpload As String)
 
-        Dim cls As New fclsBlobStorage()
         Dim blob As CloudBlockBlob
 
         If strFileToUpload <> "" Then
 
-            If cls.GetBlobStorageAccount() Is Nothing Then
+            If GetBlobStorageAccount() Is Nothing Then
                 MsgBox("The cloud storage account name or key has not been saved.  No action was taken.  Please review the cloud storage settings and try again.", MsgBoxStyle.Critical, "Missing cloud storage account")
                 Exit Sub
             End If
             ' get the block blob in the configured storage container
-            blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileToUpload))
+            blob = GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileToUpload))
             ' upload the file
-            cls.UploadFileToBlob(blob, strFileToUpload)
+            UploadFileToBlob(blob, strFileToUpload)
 
         Else
 
@@ -98,18 +91,17 @@ Public Class fclsBlobStorage
     ''' </summary>
     Sub DownloadCloudStorageToFile(strFileNameLocation As String)
 
-        Dim cls As New fclsBlobStorage()
         Dim blob As CloudBlockBlob
 
         ' An empty name returns quietly, with no message.
         If strFileNameLocation <> "" Then
 
-            If cls.GetBlobStorageAccount() Is Nothing Then
+            If GetBlobStorageAccount() Is Nothing Then
                 MsgBox("The cloud storage account name or key has not been saved.  No action was taken.  Please review the cloud storage settings and try again.", MsgBoxStyle.Critical, "Missing cloud storage account")
                 Exit Sub
             End If
             ' get the block blob in the configured storage container
-            blob = cls.GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileNameLocation))
+            blob = GetBlobStorageAccount().CreateCloudBlobClient.GetContainerReference(clsGlobals.GetCloudStorageContainerName()).GetBlockBlobReference(clsGlobals.StripFileName(strFileNameLocation))
             ' download the file
             blob.DownloadToFile(strFileNameLocation, IO.FileMode.Create)
 

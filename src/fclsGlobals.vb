@@ -404,12 +404,9 @@ Public Class fclsGlobals
     End Function
 
     Public Function GetAssemblyVersion() As String
-        Dim ClientVersion As String
-
         ' This is the file version. GetPublishVersion reads the assembly version, and the two can
         ' differ.
-        ClientVersion = FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).FileVersion
-        Return ClientVersion
+        Return FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).FileVersion
     End Function
 
     Public Function GetPublishVersion() As String
@@ -419,17 +416,11 @@ Public Class fclsGlobals
     End Function
 
     Public Function GetAssemblyCopyright() As String
-        Dim AssemblyCopyright As String
-
-        AssemblyCopyright = FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).LegalCopyright
-        Return AssemblyCopyright
+        Return FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).LegalCopyright
     End Function
 
     Public Function GetAssemblyCompanyName() As String
-        Dim AssemblyCompany As String
-
-        AssemblyCompany = FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).CompanyName
-        Return AssemblyCompany
+        Return FileVersionInfo.GetVersionInfo(GetExecutingAssembly.Location).CompanyName
     End Function
 
     Public Function GetRegistryVersion() As String
