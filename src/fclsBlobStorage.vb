@@ -1,10 +1,6 @@
-Imports System.Data.SqlClient
-Imports System.Drawing.Printing
 Imports System.IO
-Imports System.Net.Mail
 Imports Microsoft.WindowsAzure.Storage
 Imports Microsoft.WindowsAzure.Storage.Blob
-Imports FirebirdSql.Data.FirebirdClient
 
 Public Class fclsBlobStorage
 

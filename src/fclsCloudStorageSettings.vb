@@ -1,7 +1,3 @@
-Imports System.CodeDom
-Imports System.IO
-Imports Microsoft.WindowsAzure.Storage
-
 Public Class fclsCloudStorageSettings
 
     Dim clsGlobals As fclsGlobals = New fclsGlobals()

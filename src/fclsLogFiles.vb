@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.IO.Directory
 Imports System.IO.Path
-Imports System.Security.Permissions
 ''' <summary>
 ''' Lists every file in the log folder by bare name and opens the chosen one in Notepad. The folder
 ''' is the configured location, or CurDir()\Logs when none is set.
