@@ -15,7 +15,7 @@ Public Class fclsEditBackupTask
     ''' <summary>
     ''' In Edit mode this holds the row loaded for gloBackupTaskID. In Add mode it stays Nothing.
     ''' </summary>
-    Dim m_BackupTask As DataRow        ' Used to return the EventDocument created
+    Dim m_BackupTask As DataRow
     Dim m_BackupTaskID As Integer
     Dim BackupSvc As FbBackup = New FirebirdSql.Data.Services.FbBackup
     Dim strInitialDir As String        ' Initial active directory
@@ -331,18 +331,18 @@ Public Class fclsEditBackupTask
     End Sub
 
     Private Sub btnRestoreLocation_Click(sender As Object, e As EventArgs) Handles btnRestoreLocation.Click
-        Dim dlgBackupLocation As FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog()
+        Dim dlgRestoreLocation As FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog()
 
-        dlgBackupLocation.Description = "Select the folder location for the restore file"
+        dlgRestoreLocation.Description = "Select the folder location for the restore file"
 
         If txtRestoreLocation.Text = "" Then
-            dlgBackupLocation.SelectedPath = CurDir() & "\"
+            dlgRestoreLocation.SelectedPath = CurDir() & "\"
         Else
-            dlgBackupLocation.SelectedPath = txtRestoreLocation.Text
+            dlgRestoreLocation.SelectedPath = txtRestoreLocation.Text
         End If
 
-        If dlgBackupLocation.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            txtRestoreLocation.Text = dlgBackupLocation.SelectedPath & "\"
+        If dlgRestoreLocation.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            txtRestoreLocation.Text = dlgRestoreLocation.SelectedPath & "\"
         Else
             ' As with the backup folder, cancelling clears the restore location. When restores are
             ' allowed, save then rejects the empty field.
@@ -402,7 +402,7 @@ Public Class fclsEditBackupTask
         ' The task is saved through the same logon details used to fetch it in Load.
         Dim connStr As String = clsGlobals.LoadDSNLogOnDetails
         Dim objFBConn As FbConnection = New FbConnection(connStr)
-        ' Open the connection to the DataPro.fdb
+        ' Open the connection to the task database
         objFBConn.Open()
 
         ' Based on the gloEditMode, determine if we need to call the ADD or CHANGE stored procedure
@@ -570,7 +570,7 @@ Public Class fclsEditBackupTask
             Return
         End Try
 
-        ' Close the connection to the DataPro.fdb
+        ' Close the connection to the task database
         objFBConn.Close()
         objFBCmd.Dispose()
         ' The caller sees OK only after the stored procedure has run without raising an exception.

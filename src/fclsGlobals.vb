@@ -681,16 +681,16 @@ Public Class fclsGlobals
 
     Public Function ListDGVColumnNames(ByVal dgv As DataGridView) As String
         Dim headerText As String
-        Dim rowct As Integer
+        Dim intColumnIndex As Integer
         Dim column As DataGridViewColumn
 
         headerText = ""
-        rowct = 0
+        intColumnIndex = 0
         For Each column In dgv.Columns
             ' The numbers are zero-based column indexes, matching the column argument of
             ' dgv(column, row).
-            headerText = headerText & rowct & " " & column.Name & vbNewLine
-            rowct = rowct + 1
+            headerText = headerText & intColumnIndex & " " & column.Name & vbNewLine
+            intColumnIndex = intColumnIndex + 1
         Next
         Return headerText
     End Function
